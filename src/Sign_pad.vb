@@ -635,28 +635,28 @@ Public Class Sign_pad
                         draw_ptr += 1
 
                         If writebyte And 1 Then
-                            g.DrawLine(Pens.Black, x - bitcount + 1, y, x - bitcount + 1, y + 1)
+                            g.FillRectangle(Brushes.Black, x - bitcount + 1, y, 1, 1)
                         End If
                         If writebyte And 2 Then
-                            g.DrawLine(Pens.Black, x - bitcount + 2, y, x - bitcount + 2, y + 1)
+                            g.FillRectangle(Brushes.Black, x - bitcount + 2, y, 1, 1)
                         End If
                         If writebyte And 4 Then
-                            g.DrawLine(Pens.Black, x - bitcount + 3, y, x - bitcount + 3, y + 1)
+                            g.FillRectangle(Brushes.Black, x - bitcount + 3, y, 1, 1)
                         End If
                         If writebyte And 8 Then
-                            g.DrawLine(Pens.Black, x - bitcount + 4, y, x - bitcount + 4, y + 1)
+                            g.FillRectangle(Brushes.Black, x - bitcount + 4, y, 1, 1)
                         End If
                         If writebyte And 16 Then
-                            g.DrawLine(Pens.Black, x - bitcount + 5, y, x - bitcount + 5, y + 1)
+                            g.FillRectangle(Brushes.Black, x - bitcount + 5, y, 1, 1)
                         End If
                         If writebyte And 32 Then
-                            g.DrawLine(Pens.Black, x - bitcount + 6, y, x - bitcount + 6, y + 1)
+                            g.FillRectangle(Brushes.Black, x - bitcount + 6, y, 1, 1)
                         End If
                         If writebyte And 64 Then
-                            g.DrawLine(Pens.Black, x - bitcount + 7, y, x - bitcount + 7, y + 1)
+                            g.FillRectangle(Brushes.Black, x - bitcount + 7, y, 1, 1)
                         End If
                         If writebyte And 128 Then
-                            g.DrawLine(Pens.Black, x, y, x, y + 1)
+                            g.FillRectangle(Brushes.Black, x, y, 1, 1)
                         End If
                         bitcount = 0
                     End If
@@ -664,6 +664,7 @@ Public Class Sign_pad
                 Next
 
             Next
+            PictureBox1.Refresh()
 
         End If
     End Sub
