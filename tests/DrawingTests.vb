@@ -1,5 +1,21 @@
 Public Class DrawingTests
-    Private ReadOnly Line As Point() = {New Point(100, 100), New Point(200, 120), New Point(300, 100)}
+    ''' <summary>
+    ''' A stroke along the line y from x = 100 to 300: slow in 4-pixel steps, fast in two.
+    ''' </summary>
+    Private Function Slow(y As Integer) As Point()
+        Return Enumerable.Range(0, 51).Select(Function(i) New Point(100 + 4 * i, y)).ToArray()
+    End Function
+
+    Private Function Fast(y As Integer) As Point()
+        Return {New Point(100, y), New Point(200, y), New Point(300, y)}
+    End Function
+
+    ''' <summary>
+    ''' How many ink pixels the stroke along the line y has in column 200.
+    ''' </summary>
+    Private Function Thickness(pad As Sign_pad, y As Integer) As Integer
+        Return Ink(pad).Where(Function(p) p.X = 200 AndAlso Math.Abs(p.Y - y) < 20).Count
+    End Function
 
     <Fact>
     Sub StartShowsWhiteCanvasWithSoftPen()
@@ -12,34 +28,36 @@ Public Class DrawingTests
     End Sub
 
     <Fact>
-    Sub SoftPenDrawsStrokes()
+    Sub SoftPenDrawsThinnerWhenFaster()
         Using pad = NewPad()
-            Stroke(pad, Line)
-            Dim first = Ink(pad).Count
-            Stroke(pad, New Point(100, 200), New Point(150, 210), New Point(250, 200))
-            Assert.InRange(first, 1, Ink(pad).Count - 1)
+            Stroke(pad, Slow(50))
+            Stroke(pad, Fast(150))
+            Assert.InRange(Thickness(pad, 150), 1, Thickness(pad, 50) - 1)
         End Using
     End Sub
 
     <Fact>
-    Sub InkPenStampsTheNib()
+    Sub InkPenStampsTheNibAlongTheStroke()
         Using pad = NewPad()
+            Stroke(pad, Fast(100))
+            Dim soft = Ink(pad)
+            pad.Button1.PerformClick()
             Raise(pad.CheckBox2, "Click", EventArgs.Empty)
-            Stroke(pad, Line)
-            Dim first = Ink(pad).Count
-            Stroke(pad, New Point(100, 200), New Point(150, 210), New Point(250, 200))
-            Assert.InRange(first, 1, Ink(pad).Count - 1)
+            Stroke(pad, Fast(100))
+            Dim stamped = Ink(pad)
+            Assert.NotEqual(soft, stamped)
+            Assert.All(Enumerable.Range(100, 201), Sub(x) Assert.Contains(stamped, Function(p) p.X = x))
         End Using
     End Sub
 
     <Fact>
-    Sub HardPenDrawsAFixedLine()
+    Sub HardPenDrawsAFixedWidth()
         Using pad = NewPad()
             Raise(pad.CheckBox3, "Click", EventArgs.Empty)
-            Stroke(pad, New Point(100, 100), New Point(300, 100))
-            Dim drawn = Ink(pad)
-            Assert.Contains(New Point(200, 100), drawn)
-            Assert.DoesNotContain(New Point(200, 106), drawn)
+            Stroke(pad, Slow(50))
+            Stroke(pad, Fast(150))
+            Assert.Equal(Thickness(pad, 50), Thickness(pad, 150))
+            Assert.InRange(Thickness(pad, 50), 3, 6)
         End Using
     End Sub
 
@@ -57,22 +75,25 @@ Public Class DrawingTests
     End Sub
 
     <Fact>
-    Sub ThicknessBarScalesThePen()
+    Sub ThicknessBarScalesEveryPen()
         Using pad = NewPad()
-            Raise(pad.CheckBox3, "Click", EventArgs.Empty)
-            pad.HScrollBar1.Value = 0
-            Stroke(pad, New Point(100, 50), New Point(300, 50))
-            pad.HScrollBar1.Value = 90
-            Stroke(pad, New Point(100, 150), New Point(300, 150))
-            Dim drawn = Ink(pad)
-            Assert.InRange(drawn.Where(Function(p) p.Y < 100).Count * 2, 1, drawn.Where(Function(p) p.Y > 100).Count)
+            For Each style In {pad.CheckBox1, pad.CheckBox2, pad.CheckBox3}
+                Raise(style, "Click", EventArgs.Empty)
+                pad.Button1.PerformClick()
+                pad.HScrollBar1.Value = 0
+                Stroke(pad, Slow(50))
+                pad.HScrollBar1.Value = 90
+                Stroke(pad, Slow(150))
+                Dim drawn = Ink(pad)
+                Assert.InRange(drawn.Where(Function(p) p.Y < 100).Count * 2, 1, drawn.Where(Function(p) p.Y > 100).Count)
+            Next
         End Using
     End Sub
 
     <Fact>
     Sub ClearWhitensTheCanvas()
         Using pad = NewPad()
-            Stroke(pad, Line)
+            Stroke(pad, Slow(100))
             pad.Button1.PerformClick()
             Assert.Empty(Ink(pad))
         End Using
@@ -83,7 +104,7 @@ Public Class DrawingTests
         Using pad = NewPad()
             For Each style In {pad.CheckBox1, pad.CheckBox2, pad.CheckBox3}
                 Raise(style, "Click", EventArgs.Empty)
-                Stroke(pad, Line)
+                Stroke(pad, Fast(100))
                 Dim drawn = Ink(pad)
                 Stroke(pad, New Point(600, 200))
                 Assert.Equal(drawn, Ink(pad))
@@ -95,11 +116,11 @@ Public Class DrawingTests
     Sub WithNeitherSoftNorInkTheHardPenDraws()
         Using pad = NewPad()
             Raise(pad.CheckBox3, "Click", EventArgs.Empty)
-            Stroke(pad, Line)
+            Stroke(pad, Fast(100))
             Dim hard = Ink(pad)
             pad.Button1.PerformClick()
             pad.CheckBox3.Checked = False
-            Stroke(pad, Line)
+            Stroke(pad, Fast(100))
             Assert.Equal(hard, Ink(pad))
         End Using
     End Sub
