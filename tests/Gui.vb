@@ -1,6 +1,3 @@
-Imports System.Reflection
-Imports Microsoft.Win32
-
 ' The forms share one X display, so the tests run one at a time.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
