@@ -583,6 +583,7 @@ Public Class Sign_pad
                 cadFileHandle.Read(file_data, 0, file_len)
             Catch ex As Exception
                 MsgBox("Open .SGProfile Error 2112." & vbCrLf & ex.Message)
+                cadFileHandle.Close()
                 Exit Sub
             End Try
             Try
@@ -712,7 +713,9 @@ Public Class Sign_pad
         Try
             ' The writable open plus CreateSubKey creates the two subkeys under HKCU\SOFTWARE when
             ' they are absent.
-            Registry.CurrentUser.OpenSubKey("SOFTWARE", True).CreateSubKey("JalnoNix").CreateSubKey("SDWM").SetValue(item, strValue)
+            Using software As RegistryKey = Registry.CurrentUser.OpenSubKey("SOFTWARE", True), jalnoNix As RegistryKey = software.CreateSubKey("JalnoNix"), sdwm As RegistryKey = jalnoNix.CreateSubKey("SDWM")
+                sdwm.SetValue(item, strValue)
+            End Using
         Catch ex As Exception
             MsgBox("Error:507 Error to write registration." & vbCrLf & ex.Message)
         End Try
